@@ -17,7 +17,7 @@ Public Class Envois
         Dim FTP_Login As String = Registry.GetValue(FTP_Info, "login", "")
         Dim FTP_Password_hash As String = Registry.GetValue(FTP_Info, "password", "")
         Dim FTP_Port As String = Registry.GetValue(FTP_Info, "port", "")
-        Dim FTP_Password As String = Base64Decode(FTP_Password_hash)
+        Dim FTP_Password As String = Winged.Base64Decode(FTP_Password_hash)
 
         If FTP_IP = "" Or FTP_Login = "" Or FTP_Port = "" Then
             File.Delete(Path.GetTempPath & nom_fichier.Text)

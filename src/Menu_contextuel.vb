@@ -3,7 +3,7 @@ Imports System.IO
 Imports Office = Microsoft.Office.Core
 
 <ComVisible(True)>
-Public Class Menu_contextuel
+Partial Public Class Menu_contextuel
     Implements Office.IRibbonExtensibility
 
 

@@ -2,53 +2,7 @@ Imports Microsoft.Office.Core
 Imports System.Windows.Forms
 Imports Microsoft.Office.Interop.Outlook
 
-''' <summary>
-''' COM-visible so that Office can call GetCustomUI and the public button callbacks through COM.
-''' </summary>
-<System.Runtime.InteropServices.ComVisible(True)>
-Public Class Menu_contextuel
-    Implements Microsoft.Office.Core.IRibbonExtensibility
-
-    ' Interface Ruban
-    Private ribbon As Microsoft.Office.Core.IRibbonUI
-
-
-    ''' <summary>
-    ''' Loads custom Ribbon XML markup into memory.
-    ''' </summary>
-    Public Function GetCustomUI(ByVal ribbonID As String) As String Implements Microsoft.Office.Core.IRibbonExtensibility.GetCustomUI
-        ' Each onAction value must match a public Sub name below exactly. Renaming either side
-        ' leaves that button doing nothing when clicked.
-        Try
-            ' On ecrit ici notre ruban en XML
-            Dim menu As String = "<customUI xmlns=""http://schemas.microsoft.com/office/2009/07/customui""> " & _
-               "       <ribbon>       " & _
-               "            <tabs>        " & _
-               "               <tab id=""myAddinTab"" label=""Winged"">     " & _
-               "                    <group id=""myAddinGroup"" label=""Table de transfert"">" & _
-               "                           <button id=""doTransfert"" label=""DO Transfert"" " & _
-               "                                   size=""large""  imageMso=""Disorder"" " & _
-               "                                   onAction=""WingedDoTransfert"" />  " & _
-               "                           <button id=""doparamconx"" label=""Edit Parametre"" " & _
-               "                                   size=""large""  imageMso=""EditGroupsAndContacts"" " & _
-               "                                   onAction=""WingedParametrageConnexion"" />  " & _
-               "               </group>   " & _
-               "               </tab> " & _
-               "         </tabs> " & _
-               "     </ribbon> " & _
-               "</customUI>"
-
-            'On renvoie la chaine en retour (type string)
-            Return menu
-
-        Catch testerror As System.Exception
-            Globals.Winged.DoTranstfert()
-
-            Return "Error : " + testerror.Message
-
-
-        End Try
-    End Function
+Partial Public Class Menu_contextuel
 
     ' Callback for button WingedDoTransfert action 
     Public Sub WingedDoTransfert(control As IRibbonControl)
@@ -83,7 +37,7 @@ Public Class Menu_contextuel
             port = CStr(Microsoft.Win32.Registry.GetValue(reg, "port", ""))
 
             ' creation et envoi des information collecter au window form de parametrage
-            Dim form_parametrage_ftp As Parametre_access = New Parametre_access()
+            Dim form_parametrage_ftp As ParametreFTP = New ParametreFTP()
             form_parametrage_ftp.ip_address.Text = ip_address
             form_parametrage_ftp.login.Text = login
             ' The password is stored encrypted and shown decrypted. If decoding fails, a message
@@ -110,8 +64,8 @@ Public Class Menu_contextuel
             port = CStr(Microsoft.Win32.Registry.GetValue(reg, "port", ""))
 
             ' creation et envoi des information collecter au window form de parametrage
-            Dim form_parametrage_db As Parametre_accessdb = New Parametre_accessdb()
-            form_parametrage_db.database_name.Text = database
+            Dim form_parametrage_db As ParametreDB = New ParametreDB()
+            form_parametrage_db.database.Text = database
             form_parametrage_db.ip_address.Text = ip_address
             form_parametrage_db.login.Text = login
             ' As in the ftp form, a failed decode shows a message and leaves the password field
