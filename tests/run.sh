@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Builds the add-in, the stand-in Outlook and the tests, starts a scratch MariaDB server (loaded
 # with src/files.sql) and FTP server on loopback, runs the tests under Xvfb with a scratch HOME
-# (so a scratch registry), then stops the servers.
+# (so a scratch registry) and temp folder, then stops the servers.
 set -eu
 cd "$(dirname "$0")/.."
 dotnet build tests/WingedTests.vbproj -nologo -v q
@@ -25,13 +25,13 @@ GRANT ALL ON ged.* TO 'winged'@'127.0.0.1';
 SQL
 mariadb -S "$work/db.sock" -u root ged < src/files.sql
 
-mkdir -p "$WINGED_FTP_ROOT" "$work/home"
+mkdir -p "$WINGED_FTP_ROOT" "$work/home" "$work/tmp"
 /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p "$WINGED_FTP_PORT" -u winged -P secret -d "$WINGED_FTP_ROOT" -w > "$work/ftp.log" 2>&1 &
 pids+=($!)
 for _ in $(seq 60); do (exec 3<>"/dev/tcp/127.0.0.1/$WINGED_FTP_PORT") 2>/dev/null && break; sleep 0.5; done
 
 status=0
-(cd tests/bin/Debug/net48 && HOME="$work/home" xvfb-run -a mono "$runner" WingedTests.dll --noheader) || status=$?
+(cd tests/bin/Debug/net48 && HOME="$work/home" TMPDIR="$work/tmp" xvfb-run -a mono "$runner" WingedTests.dll --noheader) || status=$?
 /usr/bin/python3 - tests/bin/Debug/net48/TestResult.xml <<'PY'
 import sys, xml.etree.ElementTree as ET
 run = ET.parse(sys.argv[1]).getroot()
