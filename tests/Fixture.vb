@@ -78,22 +78,21 @@ Public Class Fixture
         Registry.SetValue("HKEY_CURRENT_USER\Software\ElroTia\ged\protocole", "type", type)
     End Sub
 
-    ''' <summary>Points the FTP settings at the FTP server of tests/run.sh.</summary>
-    Public Shared Sub SetFtp(Optional ByVal password As String = "secret")
-        Dim key As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\ftp"
+    ''' <summary>Points the protocol's settings at the server of tests/run.sh whose port that variable holds; gives the key.</summary>
+    Private Shared Function SetServer(ByVal protocol As String, ByVal portVariable As String, ByVal password As String) As String
+        Dim key As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\" & protocol
         Registry.SetValue(key, "ip_address", "127.0.0.1")
         Registry.SetValue(key, "login", "winged")
         Registry.SetValue(key, "password", Winged.Base64Encode(password))
-        Registry.SetValue(key, "port", Environment.GetEnvironmentVariable("WINGED_FTP_PORT"))
+        Registry.SetValue(key, "port", Environment.GetEnvironmentVariable(portVariable))
+        Return key
+    End Function
+
+    Public Shared Sub SetFtp(Optional ByVal password As String = "secret")
+        SetServer("ftp", "WINGED_FTP_PORT", password)
     End Sub
 
-    ''' <summary>Points the database settings at the MariaDB server of tests/run.sh.</summary>
     Public Shared Sub SetDb(Optional ByVal password As String = "secret")
-        Dim key As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\db"
-        Registry.SetValue(key, "ip_address", "127.0.0.1")
-        Registry.SetValue(key, "login", "winged")
-        Registry.SetValue(key, "password", Winged.Base64Encode(password))
-        Registry.SetValue(key, "port", Environment.GetEnvironmentVariable("WINGED_DB_PORT"))
-        Registry.SetValue(key, "database", "ged")
+        Registry.SetValue(SetServer("db", "WINGED_DB_PORT", password), "database", "ged")
     End Sub
 End Class
