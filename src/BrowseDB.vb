@@ -25,7 +25,7 @@ Public Class BrowseDB
         Dim sConn As String = "Server=" & ip_address & ";Port=" & port & ";User=" & login & ";Password=" & password & ";Database=" & dbase & ";" & "SslMode=Preferred;"
 
         'Objects for mysql
-        Dim c As MySqlConnection
+        Dim c As MySqlConnection = Nothing
         Dim cmd As MySqlCommand
         Dim rdr As MySqlDataReader
 
@@ -60,12 +60,18 @@ Public Class BrowseDB
             rdr.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Impossible de lister les dossiers du serveur SQL", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If c IsNot Nothing Then c.Close()
         End Try
         ' The root is expanded even when the query fails, so it stays visible.
         TreeView1.Nodes(0).Expand()
     End Sub
 
     Private Sub Valider_Click(sender As Object, e As EventArgs) Handles Valider.Click
+        'the root node should not be able to select
+        If TreeView1.SelectedNode.Text = "WinGed" Then
+            Exit Sub
+        End If
         'Envoisdb param
         Envoisdb.EnvoisDB.num_dossier.Text = TreeView1.SelectedNode.FullPath
         Envoisdb.EnvoisDB.Id_finder.Text = TreeView1.SelectedNode.Name
@@ -109,7 +115,7 @@ Public Class BrowseDB
         Else
             Dim sConn As String = "Server=" & ip_address & ";Port=" & port & ";User=" & login & ";Password=" & password & ";Database=" & dbase & ";" & "SslMode=Preferred;"
             'Objects for mysql
-            Dim c As MySqlConnection
+            Dim c As MySqlConnection = Nothing
             Dim cmd As MySqlCommand
             Dim rdr As MySqlDataReader
 
@@ -140,6 +146,8 @@ Public Class BrowseDB
                 rdr.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Impossible de lister les dossiers du serveur SQL", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If c IsNot Nothing Then c.Close()
             End Try
             TreeView1.SelectedNode.Expand()
         End If

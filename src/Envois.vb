@@ -27,13 +27,13 @@ Public Class Envois
 
         Dim num_dossier_GED As String = num_dossier.Text
 
-        num_dossier_GED = num_dossier_GED.Remove(0, 6)
-
-        Dim ReqDirPath As String = "ftp://" & FTP_IP & ":" & FTP_Port & "/" & num_dossier_GED
-        Dim ReqPathDocAttach As String = "ftp://" & FTP_IP & ":" & FTP_Port & "/" & num_dossier_GED & "/" & nom_fichier.Text
-        Dim DocToPut As String = Path.GetTempPath & nom_fichier.Text
-
         Try
+            num_dossier_GED = num_dossier_GED.Remove(0, 6)
+
+            Dim ReqDirPath As String = "ftp://" & FTP_IP & ":" & FTP_Port & "/" & num_dossier_GED
+            Dim ReqPathDocAttach As String = "ftp://" & FTP_IP & ":" & FTP_Port & "/" & num_dossier_GED & "/" & nom_fichier.Text
+            Dim DocToPut As String = Path.GetTempPath & nom_fichier.Text
+
             'Test Connexion au compte FTP
             Dim ftp As FtpWebRequest = DirectCast(FtpWebRequest.Create(ReqDirPath), FtpWebRequest)
             ftp.Credentials = New NetworkCredential(FTP_Login, FTP_Password)
@@ -53,11 +53,12 @@ Public Class Envois
 
                 'Lecture puis transfert du fichier dans le serveur FTP
                 Dim docFTPByte As Byte() = IO.File.ReadAllBytes(DocToPut)
-                Dim S As IO.Stream = ftp_2.GetRequestStream()
+                Using S As IO.Stream = ftp_2.GetRequestStream()
 
-                S.Write(docFTPByte, 0, docFTPByte.Length)
-                S.Close()
-                S.Dispose()
+                    S.Write(docFTPByte, 0, docFTPByte.Length)
+                    S.Close()
+                    S.Dispose()
+                End Using
 
                 'Suppression du fichier du dossier temp.
                 File.Delete(DocToPut)
@@ -70,7 +71,7 @@ Public Class Envois
 
                 Dim response As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
                 File.Delete(DocToPut)
-                MsgBox("Erreur de connexion au serveur. Erreur " & response.StatusCode, vbOKOnly, "Erreur connexion")
+                MsgBox("Erreur de connexion au serveur. Erreur " & If(response Is Nothing, ex.Message, CStr(response.StatusCode)), vbOKOnly, "Erreur connexion")
             End Try
 
         Catch ex As Exception

@@ -18,9 +18,10 @@ Public Class ParametreFTP
 
         If (regKey Is Nothing) Then
 
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\ftp")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\ftp").Close()
 
         End If
+        If regKey IsNot Nothing Then regKey.Close()
 
 
         ' Cherche les clefs dans le registre
@@ -92,12 +93,12 @@ Public Class ParametreFTP
             rkey.Close()
 
 
-            ftpRequest = CType(WebRequest.Create("ftp://" & ip & ":" & por), FtpWebRequest)
-            ftpRequest.KeepAlive = False
-            ftpRequest.Credentials = New NetworkCredential(log, mdp)
-            ftpRequest.Method = WebRequestMethods.Ftp.ListDirectory
-
             Try
+                ftpRequest = CType(WebRequest.Create("ftp://" & ip & ":" & por), FtpWebRequest)
+                ftpRequest.KeepAlive = False
+                ftpRequest.Credentials = New NetworkCredential(log, mdp)
+                ftpRequest.Method = WebRequestMethods.Ftp.ListDirectory
+
                 ftpResponse = CType(ftpRequest.GetResponse(), FtpWebResponse) 'Send request to get response
                 ftpResponse.Close() ' Connexion you request are open and close
                 MsgBox("Connexion au serveur FTP réussie.", vbOKOnly, "Connexion OK")
@@ -110,6 +111,8 @@ Public Class ParametreFTP
                 Else
                     MsgBox("Erreur de connexion au serveur. Erreur : " & ex.Message, vbOKOnly, "Erreur connexion")
                 End If
+            Catch ex As UriFormatException
+                MsgBox("Erreur de connexion au serveur. Erreur : " & ex.Message, vbOKOnly, "Erreur connexion")
             End Try
 
 

@@ -32,8 +32,9 @@ Public Class Envoisdb
         Else
             ' Id_finder holds the target folder id, which is used as parent_id.
             Dim num_dossier_hidden_int As String = Id_finder.Text
+            Dim cn As MySqlConnection = Nothing
             Try
-                Dim cn As New MySqlConnection("Server=" & ip & ";Port=" & port & ";User=" & login & ";Password=" & password & ";Database=" & bdd & ";SslMode=Preferred")
+                cn = New MySqlConnection("Server=" & ip & ";Port=" & port & ";User=" & login & ";Password=" & password & ";Database=" & bdd & ";SslMode=Preferred")
 
                 If cn.State <> ConnectionState.Open Then cn.Open()
                 Dim nom_fichier_hidden As String = nom_fichier.Text
@@ -102,6 +103,7 @@ Public Class Envoisdb
                 End If
                 cn.Close()
             Catch ex As Exception
+                If cn IsNot Nothing Then cn.Close()
                 File.Delete(Path.GetTempPath & nom_fichier.Text)
                 MsgBox("Erreur de connexion a la base de donnée ou de transfert", vbOKOnly, Title:="Erreur connexion")
             End Try

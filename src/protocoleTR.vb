@@ -16,8 +16,9 @@ Public Class protocoleTR
         cleOk = My.Computer.Registry.CurrentUser.OpenSubKey("Software\ElroTia\ged\protocole", True)
         ' The key is created when missing so the write below and later loads always find it.
         If cleOk Is Nothing Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\protocole")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\protocole").Close()
         End If
+        If cleOk IsNot Nothing Then cleOk.Close()
 
         If db.Checked Then
             valeur = "db"
@@ -25,7 +26,7 @@ Public Class protocoleTR
             valeur = "ftp"
         End If
         regs = Microsoft.Win32.Registry.CurrentUser
-        ' Reopened because cleOk stays Nothing when the key was just created above.
+        ' Reopened because cleOk was closed above, or stays Nothing when the key was just created.
         cleOk = regs.OpenSubKey("Software\ElroTia\ged\protocole", True)
         cleOk.SetValue("type", valeur, key)
         cleOk.Close()
@@ -44,8 +45,9 @@ Public Class protocoleTR
         path = "HKEY_CURRENT_USER\Software\ElroTia\ged\protocole"
         cleOk = My.Computer.Registry.CurrentUser.OpenSubKey("Software\ElroTia\ged\protocole", True)
         If cleOk Is Nothing Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\protocole")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\protocole").Close()
         End If
+        If cleOk IsNot Nothing Then cleOk.Close()
 
         valeur = CStr(Microsoft.Win32.Registry.GetValue(path, "type", ""))
         ' Only an exact "ftp" selects FTP; a missing or other value falls back to database, so one

@@ -44,6 +44,8 @@ Public Class DbTests
     <Test>
     Public Sub MailIsARowOfTheFolderChosenInBrowseDB()
         Dim saved As Byte() = File.ReadAllBytes(tempFile)
+        Dim connections As String = "SELECT COUNT(*) FROM information_schema.processlist WHERE user = 'winged'"
+        Dim before As Long = CLng(Query(connections))
         Fixture.Click(form, "Browse")
         Dim browse As BrowseDB = Fixture.OpenForm(Of BrowseDB)()
         Dim tree As TreeView = Fixture.Find(Of TreeView)(browse, "TreeView1")
@@ -55,6 +57,7 @@ Public Class DbTests
         tree.SelectedNode = clientsNode
         Assert.That(clientsNode.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text), [Is].EqualTo({"Martin"}), "once, however often selected")
         tree.SelectedNode = clientsNode.Nodes(0)
+        Assert.That(CLng(Query(connections)), [Is].AtMost(before + 1), "each listing closes its connection")
         Fixture.Click(browse, "Valider")
         Assert.That(Fixture.Find(Of TextBox)(form, "num_dossier").Text, [Is].EqualTo("WinGed\Clients\Martin"))
 

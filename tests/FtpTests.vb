@@ -44,6 +44,8 @@ Public Class FtpTests
         Fixture.Find(Of TextBox)(form, "num_dossier").Text = "WinGed\Absent"
         Assert.That(Fixture.Boxes(Sub() Fixture.Click(form, "valid")), Has.Exactly(1).Contains("le numéro de dossier n'existe pas dans la GED"))
         Assert.That(File.Exists(tempFile), [Is].False)
+        Fixture.Find(Of TextBox)(form, "num_dossier").Text = ""
+        Assert.That(Fixture.Boxes(Sub() Fixture.Click(form, "valid")), Has.Exactly(1).Contains("le numéro de dossier n'existe pas dans la GED"), "no folder chosen")
     End Sub
 
     <Test>

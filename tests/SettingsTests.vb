@@ -52,6 +52,11 @@ Public Class SettingsTests
         Dim form As ParametreFTP = Fixture.OpenForm(Of ParametreFTP)()
         Assert.That(Fixture.Boxes(Sub() Fixture.Click(form, "test")), [Is].EqualTo({"Erreur connexion: Erreur de connexion au serveur. Erreur : 530"}))
         Assert.That(form.IsDisposed, [Is].False)
+        Dim port As TextBox = Fixture.Find(Of TextBox)(form, "port")
+        Dim serverPort As String = port.Text
+        port.Text = "abc"
+        Assert.That(Fixture.Boxes(Sub() Fixture.Click(form, "test")), Has.Exactly(1).StartsWith("Erreur connexion: Erreur de connexion au serveur. Erreur : "))
+        port.Text = serverPort
 
         Fixture.Find(Of TextBox)(form, "password").Text = "secret"
         Assert.That(Fixture.Boxes(Sub() Fixture.Click(form, "test")), [Is].EqualTo({"Connexion OK: Connexion au serveur FTP réussie."}))
