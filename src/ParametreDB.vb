@@ -21,8 +21,9 @@ Public Class ParametreDB
         myReg = My.Computer.Registry.CurrentUser.OpenSubKey("Software\ElroTia\ged\db", True)
         If myReg Is Nothing Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\db").Close()
+        Else
+            myReg.Close()
         End If
-        If myReg IsNot Nothing Then myReg.Close()
 
         keyPath = "HKEY_CURRENT_USER\Software\ElroTia\ged\db"
 

@@ -20,8 +20,9 @@ Public Class ParametreFTP
 
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\ftp").Close()
 
+        Else
+            regKey.Close()
         End If
-        If regKey IsNot Nothing Then regKey.Close()
 
 
         ' Cherche les clefs dans le registre

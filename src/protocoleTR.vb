@@ -17,8 +17,9 @@ Public Class protocoleTR
         ' The key is created when missing so the write below and later loads always find it.
         If cleOk Is Nothing Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\protocole").Close()
+        Else
+            cleOk.Close()
         End If
-        If cleOk IsNot Nothing Then cleOk.Close()
 
         If db.Checked Then
             valeur = "db"
@@ -46,8 +47,9 @@ Public Class protocoleTR
         cleOk = My.Computer.Registry.CurrentUser.OpenSubKey("Software\ElroTia\ged\protocole", True)
         If cleOk Is Nothing Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\ElroTia\ged\protocole").Close()
+        Else
+            cleOk.Close()
         End If
-        If cleOk IsNot Nothing Then cleOk.Close()
 
         valeur = CStr(Microsoft.Win32.Registry.GetValue(path, "type", ""))
         ' Only an exact "ftp" selects FTP; a missing or other value falls back to database, so one
