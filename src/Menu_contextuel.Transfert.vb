@@ -8,7 +8,7 @@ Partial Public Class Menu_contextuel
     Public Sub WingedDoTransfert(control As IRibbonControl)
         ' Ribbon callbacks must stay public and take an IRibbonControl, or Office cannot bind
         ' them.
-        Globals.Winged.DoTranstfert()
+        Globals.Winged.DoTransfert()
 
     End Sub
 
@@ -17,7 +17,7 @@ Partial Public Class Menu_contextuel
         ' lecture du protoole en place sur l'ordinateur
         Dim reg As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\protocole"
         Dim protocole As String
-        ' Same registry layout as DoTranstfert. A protocol other than ftp or db, or a missing key,
+        ' Same registry layout as DoTransfert. A protocol other than ftp or db, or a missing key,
         ' opens no form.
         protocole = CStr(Microsoft.Win32.Registry.GetValue(reg, "type", ""))
 

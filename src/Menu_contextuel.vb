@@ -26,7 +26,7 @@ Partial Public Class Menu_contextuel
     End Function
 
     Public Sub DoSynchronizeWinged(control As Office.IRibbonControl)
-        Globals.Winged.DoTranstfert()
+        Globals.Winged.DoTransfert()
     End Sub
 
     Public Sub Ribbon_Load(ribbonUI As Office.IRibbonUI)

@@ -32,7 +32,7 @@ Public NotInheritable Class Winged
     ''' and opens the matching send form with those details filled in. Only an email is written to
     ''' disk, as a .msg file in the temp folder. Other item types only fill in the type and subject.
     ''' </summary>
-    Public Sub DoTranstfert()
+    Public Sub DoTransfert()
         Dim cur As Microsoft.Office.Interop.Outlook.MAPIFolder = Application.ActiveExplorer().CurrentFolder
         Dim nom_folder As String = cur.Name
         ' These defaults reach the form unchanged when nothing is selected, when the item type is
@@ -307,7 +307,7 @@ Public NotInheritable Class Winged
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Never)> _
     Protected Overrides Sub Initialize()
         MyBase.Initialize()
-        ' Globals.Winged is set here because the ribbon callbacks reach DoTranstfert through it.
+        ' Globals.Winged is set here because the ribbon callbacks reach DoTransfert through it.
         Me.Application = Me.GetHostItem(Of Microsoft.Office.Interop.Outlook.Application)(GetType(Microsoft.Office.Interop.Outlook.Application), "Application")
         Globals.Winged = Me
 
