@@ -14,7 +14,7 @@ Public Class BrowseDB
         Dim port As String = Registry.GetValue(db_path, "port", "")
         Dim dbase As String = Registry.GetValue(db_path, "database", "")
         Dim password As String
-        password = Winged.Base64Decode(enc_password)
+        password = Winged.DecryptPassword(enc_password)
 
         ' The password is not checked, so an empty one is allowed.
         If ip_address = "" Or login = "" Or port = "" Or dbase = "" Then
@@ -109,7 +109,7 @@ Public Class BrowseDB
         Dim port As String = Registry.GetValue(db_path, "port", "")
         Dim dbase As String = Registry.GetValue(db_path, "database", "")
         Dim password As String
-        password = Winged.Base64Decode(enc_password)
+        password = Winged.DecryptPassword(enc_password)
         If ip_address = "" Or login = "" Or port = "" Or dbase = "" Then
             MsgBox("L'adresse IP, Le nom d'utilisateur, le port, la base ne peuvent être null", MsgBoxStyle.OkOnly, "Erreur")
         Else

@@ -29,7 +29,7 @@ Public Class BrowseFTP
 
         Try
             Dim ftp As FtpWebRequest = DirectCast(WebRequest.Create("ftp://" & ip_address & ":" & port & "/" & node.FullPath.Remove(0, 6)), FtpWebRequest)
-            ftp.Credentials = New NetworkCredential(login, Winged.Base64Decode(enc_password))
+            ftp.Credentials = New NetworkCredential(login, Winged.DecryptPassword(enc_password))
             ftp.Method = WebRequestMethods.Ftp.ListDirectoryDetails
             Using reader As New IO.StreamReader(ftp.GetResponse().GetResponseStream())
                 node.Nodes.Clear()

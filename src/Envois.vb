@@ -15,9 +15,9 @@ Public Class Envois
         Dim FTP_Info As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\ftp"
         Dim FTP_IP As String = Registry.GetValue(FTP_Info, "ip_address", "")
         Dim FTP_Login As String = Registry.GetValue(FTP_Info, "login", "")
-        Dim FTP_Password_hash As String = Registry.GetValue(FTP_Info, "password", "")
+        Dim FTP_Password_encrypted As String = Registry.GetValue(FTP_Info, "password", "")
         Dim FTP_Port As String = Registry.GetValue(FTP_Info, "port", "")
-        Dim FTP_Password As String = Winged.Base64Decode(FTP_Password_hash)
+        Dim FTP_Password As String = Winged.DecryptPassword(FTP_Password_encrypted)
 
         If FTP_IP = "" Or FTP_Login = "" Or FTP_Port = "" Then
             File.Delete(Path.GetTempPath & nom_fichier.Text)

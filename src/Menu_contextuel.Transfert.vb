@@ -42,7 +42,7 @@ Partial Public Class Menu_contextuel
             form_parametrage_ftp.login.Text = login
             ' The password is stored encrypted and shown decrypted. If decoding fails, a message
             ' appears and the field is left empty.
-            form_parametrage_ftp.password.Text = Winged.Base64Decode(pass)
+            form_parametrage_ftp.password.Text = Winged.DecryptPassword(pass)
             form_parametrage_ftp.port.Text = port
             form_parametrage_ftp.Show()
 
@@ -70,7 +70,7 @@ Partial Public Class Menu_contextuel
             form_parametrage_db.login.Text = login
             ' As in the ftp form, a failed decode shows a message and leaves the password field
             ' empty.
-            form_parametrage_db.password.Text = Winged.Base64Decode(pass)
+            form_parametrage_db.password.Text = Winged.DecryptPassword(pass)
             form_parametrage_db.port.Text = port
             form_parametrage_db.Show()
 

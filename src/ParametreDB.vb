@@ -36,7 +36,7 @@ Public Class ParametreDB
         password_Decrypt_string = ""
 
         If password_Encrypt_string <> "" Then
-            password_Decrypt_string = Winged.Base64Decode(password_Encrypt_string)
+            password_Decrypt_string = Winged.DecryptPassword(password_Encrypt_string)
         End If
 
         ip_address.Text = ip_address_string
@@ -63,7 +63,7 @@ Public Class ParametreDB
         port_string = port.Text
         database_string = database.Text
 
-        password_Encrypt_string = Winged.Base64Encode(password_Decrypt_string)
+        password_Encrypt_string = Winged.EncryptPassword(password_Decrypt_string)
         If ip_address_string = "" Or login_string = "" Or port_string = "" Then
             MsgBox("L'adresse IP, Le nom d'utilisateur et le port ne peuvent être null", , "Erreur")
 
@@ -112,7 +112,7 @@ Public Class ParametreDB
         port_string = port.Text
         database_string = database.Text
 
-        password_Encrypt_string = Winged.Base64Encode(password_Decrypt_string)
+        password_Encrypt_string = Winged.EncryptPassword(password_Decrypt_string)
         If ip_address_string = "" Or login_string = "" Or port_string = "" Then
             MsgBox("L'adresse IP, Le nom d'utilisateur et le port ne peuvent être null", , "Erreur")
 

@@ -14,7 +14,7 @@ Public Class ParametreFTP
         Dim loginValue As String
         Dim passwordValue As String
         Dim portValue As String
-        Dim Key As String
+        Dim encryptedPassword As String
 
         If (regKey Is Nothing) Then
 
@@ -28,11 +28,11 @@ Public Class ParametreFTP
         ' Cherche les clefs dans le registre
         ipValue = CStr(Microsoft.Win32.Registry.GetValue(keyStr, "ip_address", ""))
         loginValue = CStr(Microsoft.Win32.Registry.GetValue(keyStr, "login", ""))
-        Key = CStr(Microsoft.Win32.Registry.GetValue(keyStr, "password", ""))
+        encryptedPassword = CStr(Microsoft.Win32.Registry.GetValue(keyStr, "password", ""))
         portValue = CStr(Microsoft.Win32.Registry.GetValue(keyStr, "port", ""))
 
-        If Key <> "" Then
-            passwordValue = Winged.Base64Decode(Key)
+        If encryptedPassword <> "" Then
+            passwordValue = Winged.DecryptPassword(encryptedPassword)
         Else
             passwordValue = ""
         End If
@@ -49,7 +49,7 @@ Public Class ParametreFTP
         Dim ip As String = ip_address.Text
         Dim log As String = login.Text
         Dim mdp As String = password.Text
-        Dim tmp As String = Winged.Base64Encode(mdp)   ' encode to base64
+        Dim encrypted As String = Winged.EncryptPassword(mdp)
         Dim por As String = port.Text
 
 
@@ -61,7 +61,7 @@ Public Class ParametreFTP
             Dim rkey As Microsoft.Win32.RegistryKey = reg.OpenSubKey("Software\ElroTia\ged\ftp", True)
             rkey.SetValue("ip_address", ip, RegistryValueKind.String)
             rkey.SetValue("login", log, RegistryValueKind.String)
-            rkey.SetValue("password", tmp, RegistryValueKind.String)
+            rkey.SetValue("password", encrypted, RegistryValueKind.String)
             rkey.SetValue("port", por, RegistryValueKind.String)
             rkey.Close()
             Me.Close()
@@ -77,7 +77,7 @@ Public Class ParametreFTP
         Dim ip As String = ip_address.Text
         Dim log As String = login.Text
         Dim mdp As String = password.Text
-        Dim tmp As String = Winged.Base64Encode(mdp)   ' encode to base64
+        Dim encrypted As String = Winged.EncryptPassword(mdp)
         Dim por As String = port.Text
 
         If ip = "" Or log = "" Or por = "" Then
@@ -89,7 +89,7 @@ Public Class ParametreFTP
             Dim rkey As Microsoft.Win32.RegistryKey = reg.OpenSubKey("Software\ElroTia\ged\ftp", True)
             rkey.SetValue("ip_address", ip, RegistryValueKind.String)
             rkey.SetValue("login", log, RegistryValueKind.String)
-            rkey.SetValue("password", tmp, RegistryValueKind.String)
+            rkey.SetValue("password", encrypted, RegistryValueKind.String)
             rkey.SetValue("port", por, RegistryValueKind.String)
             rkey.Close()
 

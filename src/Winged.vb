@@ -184,12 +184,12 @@ Public NotInheritable Class Winged
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this encrypts. It uses AES in CBC mode with a key derived from the fixed
+    ''' Encrypts with AES in CBC mode with a key derived from the fixed
     ''' passphrase and salt, then returns the cipher bytes as Base64. A Nothing input returns "".
-    ''' Every constant must match Base64Decode exactly, or passwords already stored in the registry
+    ''' Every constant must match DecryptPassword exactly, or passwords already stored in the registry
     ''' can no longer be read.
     ''' </summary>
-    Public Shared Function Base64Encode(ByVal plainText As String) As String
+    Public Shared Function EncryptPassword(ByVal plainText As String) As String
         If plainText Is Nothing Then
             Return ""
         End If
@@ -236,11 +236,11 @@ Public NotInheritable Class Winged
     End Function
 
     ''' <summary>
-    ''' Reverses Base64Encode with the same constants. Invalid Base64, a Nothing input, or a wrong
+    ''' Reverses EncryptPassword with the same constants. Invalid Base64, a Nothing input, or a wrong
     ''' key or padding all end in the catch. The catch shows a message and returns "", so callers
     ''' always get a string.
     ''' </summary>
-    Public Shared Function Base64Decode(ByVal cipherText As String) As String
+    Public Shared Function DecryptPassword(ByVal cipherText As String) As String
         Try
             Dim passPhrase As String = "CHANGE_ME_PASSPHRASE"
             Dim saltValue As String = "CHANGE_ME_SALT"

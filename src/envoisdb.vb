@@ -20,8 +20,8 @@ Public Class Envoisdb
         Dim passwordc As String = Registry.GetValue(RegistryKey, "password", "")
         Dim port As String = Registry.GetValue(RegistryKey, "port", "")
         Dim bdd As String = Registry.GetValue(RegistryKey, "database", "")
-        ' The password is kept Base64-encoded in the registry.
-        Dim password As String = Winged.Base64Decode(passwordc)
+        ' The password is kept encrypted in the registry.
+        Dim password As String = Winged.DecryptPassword(passwordc)
 
 
         ' The password may be empty, but the other four values are required. Every branch deletes

@@ -83,7 +83,7 @@ Public Class Fixture
         Dim key As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\" & protocol
         Registry.SetValue(key, "ip_address", "127.0.0.1")
         Registry.SetValue(key, "login", "winged")
-        Registry.SetValue(key, "password", Winged.Base64Encode(password))
+        Registry.SetValue(key, "password", Winged.EncryptPassword(password))
         Registry.SetValue(key, "port", Environment.GetEnvironmentVariable(portVariable))
         Return key
     End Function

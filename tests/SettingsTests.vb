@@ -41,7 +41,7 @@ Public Class SettingsTests
         Dim key As String = "HKEY_CURRENT_USER\Software\ElroTia\ged\ftp"
         Assert.That(Registry.GetValue(key, "login", ""), [Is].EqualTo("autre"))
         Assert.That(Registry.GetValue(key, "password", ""), [Is].Not.EqualTo("nouveau"))
-        Assert.That(Winged.Base64Decode(Registry.GetValue(key, "password", "")), [Is].EqualTo("nouveau"))
+        Assert.That(Winged.DecryptPassword(Registry.GetValue(key, "password", "")), [Is].EqualTo("nouveau"))
         Assert.That(form.IsDisposed)
     End Sub
 
@@ -73,7 +73,7 @@ Public Class SettingsTests
 
         Fixture.Find(Of TextBox)(form, "password").Text = "secret"
         Assert.That(Fixture.Boxes(Sub() Fixture.Click(form, "validAndTest")), [Is].EqualTo({"Connexion OK: Connexion a la base de donnée réussie."}))
-        Assert.That(Winged.Base64Decode(Registry.GetValue("HKEY_CURRENT_USER\Software\ElroTia\ged\db", "password", "")), [Is].EqualTo("secret"))
+        Assert.That(Winged.DecryptPassword(Registry.GetValue("HKEY_CURRENT_USER\Software\ElroTia\ged\db", "password", "")), [Is].EqualTo("secret"))
         Assert.That(form.IsDisposed)
     End Sub
 
@@ -102,12 +102,12 @@ Public Class SettingsTests
 
     <Test>
     Public Sub StoredPasswordDecodesWhatWasEncodedAndNothingElse()
-        Dim cipher As String = Winged.Base64Encode("mot de passe é")
+        Dim cipher As String = Winged.EncryptPassword("mot de passe é")
         Assert.That(cipher, [Is].Not.Contains("mot de passe"))
-        Assert.That(Winged.Base64Decode(cipher), [Is].EqualTo("mot de passe é"))
+        Assert.That(Winged.DecryptPassword(cipher), [Is].EqualTo("mot de passe é"))
 
         Dim plain As String = Nothing
-        Assert.That(Fixture.Boxes(Sub() plain = Winged.Base64Decode("pas un chiffré")), Has.Exactly(1).Contains("Impossible de décoder le mot de passe"))
+        Assert.That(Fixture.Boxes(Sub() plain = Winged.DecryptPassword("pas un chiffré")), Has.Exactly(1).Contains("Impossible de décoder le mot de passe"))
         Assert.That(plain, [Is].Empty)
     End Sub
 
