@@ -40,8 +40,8 @@ Public Class Envois
             ftp.Method = WebRequestMethods.Ftp.ListDirectory
             ftp.KeepAlive = True
 
-            Dim ftpStream As FtpWebResponse = DirectCast(ftp.GetResponse, FtpWebResponse)
-            ftpStream.Close()
+            Dim ftpResponse As FtpWebResponse = DirectCast(ftp.GetResponse, FtpWebResponse)
+            ftpResponse.Close()
 
             Try
                 'On se connecte au dossier

@@ -42,8 +42,8 @@ Partial Public Class Menu_contextuel
             ftp.Show()
         ElseIf control.Id = "ParametresMysql" Then
 
-            Dim MySql As New ParametreDB
-            MySql.Show()
+            Dim db As New ParametreDB
+            db.Show()
         ElseIf control.Id = "ProtocoleTr" Then
 
             Dim proto As New protocoleTR

@@ -68,11 +68,11 @@ Public Class ParametreDB
             MsgBox("L'adresse IP, Le nom d'utilisateur et le port ne peuvent être null", , "Erreur")
 
         Else
-            Dim cleHKLM_SOFTWARE As RegistryKey
+            Dim cleHKCU As RegistryKey
             Dim myReg As RegistryKey
 
-            cleHKLM_SOFTWARE = Registry.CurrentUser
-            myReg = cleHKLM_SOFTWARE.OpenSubKey("Software\ElroTia\ged\db", True)
+            cleHKCU = Registry.CurrentUser
+            myReg = cleHKCU.OpenSubKey("Software\ElroTia\ged\db", True)
 
             myReg.SetValue("ip_address", ip_address_string, RegistryValueKind.String)
             myReg.SetValue("login", login_string, RegistryValueKind.String)
@@ -117,11 +117,11 @@ Public Class ParametreDB
             MsgBox("L'adresse IP, Le nom d'utilisateur et le port ne peuvent être null", , "Erreur")
 
         Else
-            Dim cleHKLM_SOFTWARE As RegistryKey
+            Dim cleHKCU As RegistryKey
             Dim myReg As RegistryKey
 
-            cleHKLM_SOFTWARE = Registry.CurrentUser
-            myReg = cleHKLM_SOFTWARE.OpenSubKey("Software\ElroTia\ged\db", True)
+            cleHKCU = Registry.CurrentUser
+            myReg = cleHKCU.OpenSubKey("Software\ElroTia\ged\db", True)
 
             myReg.SetValue("ip_address", ip_address_string, RegistryValueKind.String)
             myReg.SetValue("login", login_string, RegistryValueKind.String)

@@ -47,11 +47,11 @@ Public NotInheritable Class Winged
             ' When several items are selected, only the first is used. Outlook collections start
             ' at index 1.
             If Application.ActiveExplorer().Selection.Count > 0 Then
-                Dim objMailItem = Application.ActiveExplorer().Selection.Item(1)
-                If TypeOf objMailItem Is Microsoft.Office.Interop.Outlook.MailItem Then
+                Dim objItem = Application.ActiveExplorer().Selection.Item(1)
+                If TypeOf objItem Is Microsoft.Office.Interop.Outlook.MailItem Then
 
                     ' Extraction Classe mail
-                    Dim actualmail As Microsoft.Office.Interop.Outlook.MailItem = TryCast(objMailItem, Microsoft.Office.Interop.Outlook.MailItem)
+                    Dim actualmail As Microsoft.Office.Interop.Outlook.MailItem = TryCast(objItem, Microsoft.Office.Interop.Outlook.MailItem)
 
                     type_object = "Email"
                     subject_objet = actualmail.Subject
@@ -69,30 +69,30 @@ Public NotInheritable Class Winged
                     ' temp folder plus nom_fichier.
                     actualmail.SaveAs(temp_folder + nom_fichier, Microsoft.Office.Interop.Outlook.OlSaveAsType.olMSG)
 
-                ElseIf TypeOf objMailItem Is Microsoft.Office.Interop.Outlook.ContactItem Then
+                ElseIf TypeOf objItem Is Microsoft.Office.Interop.Outlook.ContactItem Then
                     ' Extraction Classe Contact
-                    Dim ActualContact As Microsoft.Office.Interop.Outlook.ContactItem = TryCast(objMailItem, Microsoft.Office.Interop.Outlook.ContactItem)
+                    Dim ActualContact As Microsoft.Office.Interop.Outlook.ContactItem = TryCast(objItem, Microsoft.Office.Interop.Outlook.ContactItem)
                     type_object = "Contact"
                     subject_objet = ActualContact.Subject
 
 
-                ElseIf TypeOf objMailItem Is Microsoft.Office.Interop.Outlook.AppointmentItem Then
+                ElseIf TypeOf objItem Is Microsoft.Office.Interop.Outlook.AppointmentItem Then
                     ' Extraction Classe Rendez vous
-                    Dim AppItem As Microsoft.Office.Interop.Outlook.AppointmentItem = TryCast(objMailItem, Microsoft.Office.Interop.Outlook.AppointmentItem)
+                    Dim AppItem As Microsoft.Office.Interop.Outlook.AppointmentItem = TryCast(objItem, Microsoft.Office.Interop.Outlook.AppointmentItem)
                     type_object = "Rendez-vous"
                     subject_objet = AppItem.Subject
 
-                ElseIf TypeOf objMailItem Is Microsoft.Office.Interop.Outlook.TaskItem Then
+                ElseIf TypeOf objItem Is Microsoft.Office.Interop.Outlook.TaskItem Then
                     'Extraction Classe Tache
-                    Dim ActualTach As Microsoft.Office.Interop.Outlook.TaskItem = TryCast(objMailItem, Microsoft.Office.Interop.Outlook.TaskItem)
+                    Dim ActualTach As Microsoft.Office.Interop.Outlook.TaskItem = TryCast(objItem, Microsoft.Office.Interop.Outlook.TaskItem)
                     type_object = "Tache"
                     ' For tasks the body, not the subject, is shown as the item information.
                     subject_objet = ActualTach.Body
 
 
-                ElseIf TypeOf objMailItem Is Microsoft.Office.Interop.Outlook.MeetingItem Then
+                ElseIf TypeOf objItem Is Microsoft.Office.Interop.Outlook.MeetingItem Then
                     ' Extraction Classe Reunion
-                    Dim ActualReunion As Microsoft.Office.Interop.Outlook.MeetingItem = TryCast(objMailItem, Microsoft.Office.Interop.Outlook.MeetingItem)
+                    Dim ActualReunion As Microsoft.Office.Interop.Outlook.MeetingItem = TryCast(objItem, Microsoft.Office.Interop.Outlook.MeetingItem)
                     type_object = "Réunion"
                     subject_objet = ActualReunion.Subject
                 End If

@@ -31,7 +31,7 @@ Public Class Envoisdb
             MsgBox("L'adresse IP, Le nom d'utilisateur, le port, la base ne peuvent être null", vbOKOnly, Title:="Erreur")
         Else
             ' Id_finder holds the target folder id, which is used as parent_id.
-            Dim num_dossier_hidden_int As String = Id_finder.Text
+            Dim num_dossier_hidden As String = Id_finder.Text
             Dim cn As MySqlConnection = Nothing
             Try
                 cn = New MySqlConnection("Server=" & ip & ";Port=" & port & ";User=" & login & ";Password=" & password & ";Database=" & bdd & ";SslMode=Preferred")
@@ -44,7 +44,7 @@ Public Class Envoisdb
 
                 Dim cm As MySqlCommand = cn.CreateCommand
                 cm.CommandText = "select id from files where mime = 'directory' and id = @parentid"
-                cm.Parameters.AddWithValue("@parentid", num_dossier_hidden_int)
+                cm.Parameters.AddWithValue("@parentid", num_dossier_hidden)
                 Dim dr As MySqlDataReader = cm.ExecuteReader
                 While dr.Read
                     Dim folder As String = Nothing
@@ -87,7 +87,7 @@ Public Class Envoisdb
                         ' once for the insert.
                         cm.Parameters.Clear()
                         cm.CommandText = "INSERT INTO files (parent_id, name, content, size, mime,mtime) VALUES (@parentid,@nameFile,@file,@FileSize,@mime,@timestamp)"
-                        cm.Parameters.AddWithValue("@parentid", num_dossier_hidden_int)
+                        cm.Parameters.AddWithValue("@parentid", num_dossier_hidden)
                         cm.Parameters.AddWithValue("@nameFile", nom_fichier_hidden)
                         cm.Parameters.AddWithValue("@file", RawData)
                         cm.Parameters.AddWithValue("@FileSize", FileSize)

@@ -9,7 +9,7 @@ Public Class protocoleTR
     Private Sub Valid_Click(sender As Object, e As EventArgs) Handles valid.Click
         Dim cleOk As Microsoft.Win32.RegistryKey
         Dim regs As Microsoft.Win32.RegistryKey
-        Dim key As Microsoft.Win32.RegistryValueKind = Microsoft.Win32.RegistryValueKind.String
+        Dim kind As Microsoft.Win32.RegistryValueKind = Microsoft.Win32.RegistryValueKind.String
 
         Dim valeur As String
 
@@ -29,7 +29,7 @@ Public Class protocoleTR
         regs = Microsoft.Win32.Registry.CurrentUser
         ' Reopened because cleOk was closed above, or stays Nothing when the key was just created.
         cleOk = regs.OpenSubKey("Software\ElroTia\ged\protocole", True)
-        cleOk.SetValue("type", valeur, key)
+        cleOk.SetValue("type", valeur, kind)
         cleOk.Close()
         Me.Close()
     End Sub
