@@ -54,10 +54,7 @@ Public Class Envois
                 'Lecture puis transfert du fichier dans le serveur FTP
                 Dim docFTPByte As Byte() = IO.File.ReadAllBytes(DocToPut)
                 Using S As IO.Stream = ftp_2.GetRequestStream()
-
                     S.Write(docFTPByte, 0, docFTPByte.Length)
-                    S.Close()
-                    S.Dispose()
                 End Using
 
                 'Suppression du fichier du dossier temp.

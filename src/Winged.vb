@@ -279,9 +279,8 @@ Public NotInheritable Class Winged
 
             Return plainText
         Catch ex As System.Exception
-            Dim msg As String = ex.Message
             ' The returned "" is what the settings form then shows as the password.
-            MsgBox("Impossible de décoder le mot de passe. Erreur :" + msg + ". Le mot de passe à été reinitialiser")
+            MsgBox("Impossible de décoder le mot de passe. Erreur :" + ex.Message + ". Le mot de passe à été reinitialiser")
             Return ""
         End Try
 

@@ -47,7 +47,6 @@ Public Class Envoisdb
                 cm.Parameters.AddWithValue("@parentid", num_dossier_hidden)
                 Dim dr As MySqlDataReader = cm.ExecuteReader
                 While dr.Read
-                    Dim folder As String = Nothing
                     test = dr.GetValue(0).ToString
                 End While
                 dr.Close()

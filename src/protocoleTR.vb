@@ -1,5 +1,3 @@
-Imports Winged_VSTO_V2_O13_O16.protocoleTR
-
 ''' <summary>
 ''' Settings window that saves the per-user transfer protocol under HKCU and reselects it when the
 ''' window loads.
@@ -34,11 +32,11 @@ Public Class protocoleTR
         Me.Close()
     End Sub
 
-    Private Sub Cancel_Click_1(sender As Object, e As EventArgs) Handles cancel.Click
+    Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles cancel.Click
         Me.Close()
     End Sub
 
-    Private Sub ProtocoleTR_Load_1(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ProtocoleTR_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim path As String
         Dim valeur As String
         Dim cleOk As Microsoft.Win32.RegistryKey
