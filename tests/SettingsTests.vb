@@ -101,7 +101,7 @@ Public Class SettingsTests
     End Sub
 
     <Test>
-    Public Sub StoredPasswordDecodesWhatWasEncodedAndNothingElse()
+    Public Sub StoredPasswordDecryptsWhatWasEncryptedAndNothingElse()
         Dim cipher As String = Winged.EncryptPassword("mot de passe é")
         Assert.That(cipher, [Is].Not.Contains("mot de passe"))
         Assert.That(Winged.DecryptPassword(cipher), [Is].EqualTo("mot de passe é"))
